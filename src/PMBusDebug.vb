@@ -563,7 +563,7 @@ Public Class PMBusDebug
     ''' <summary>
     ''' Sends every checked row that has a value. Standard commands go with the Addressrw transfer,
     ''' and user/MFR commands with the transfer chosen in column 4. A failed write puts "Error" in
-    ''' that row, and the other rows are still sent.
+    ''' that row, and the other rows are still sent. PEC, write protect and control are written last.
     ''' </summary>
     Private Sub cmdApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApply.Click
         Try
@@ -650,6 +650,7 @@ Public Class PMBusDebug
                 Next
             End If
             GlobalValue.PMBusdata = Nothing
+            WriteOtherdata()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
