@@ -32,6 +32,19 @@ Public Class DeviceTests
     End Sub
 
     <Fact>
+    Public Sub StandardCommandsAreWrittenWithTheirOwnTransfer()
+        Load(30, "OPERATION", "CLEAR_FAULTS", "MFR_ID")
+        Dim values() As String = {"80", "0", "414243"}
+        For row As Integer = 1 To 3
+            Assert.Empty(Type(Main.dataReadWrite, row, values(row - 1)))
+        Next
+        Click(Main.cmdApply)
+        ClearValues()
+        Click(Main.cmdReadData)
+        Assert.Equal({"80h", "Error", "41 42 43h"}, Column(Main.dataReadWrite, 2).Skip(1))
+    End Sub
+
+    <Fact>
     Public Sub ReadOnlyCommandRefusesAWrite()
         Load(21, "READ_VIN")
         Assert.Equal({"Invalid write operation"}, Type(Main.dataReadWrite, 1, "12"))
