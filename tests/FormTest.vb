@@ -81,7 +81,7 @@ Public MustInherit Class FormTest
         Return all
     End Function
 
-    ''' <summary>Calls a control's protected member, as a click or a key would.</summary>
+    ''' <summary>Calls an object's protected member, as a click, a key or the start would.</summary>
     Protected Shared Function Raise(ByVal target As Object, ByVal member As String, ByVal ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(member, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, args)
     End Function
