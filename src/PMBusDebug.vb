@@ -775,9 +775,9 @@ Public Class PMBusDebug
     End Sub
 
     Private Sub dataUsrMfrReadWrite_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dataUsrMfrReadWrite.EditingControlShowing
-        ' The combo columns also raise this event with a combo box control, so only the text box
-        ' gets the handler.
-        If (e.Control.GetType().ToString() = "System.Windows.Forms.DataGridViewTextBoxEditingControl") Then
+        ' The combo columns also raise this event with a combo box control, and Mono may hand no
+        ' control at all, so only the text box gets the handler.
+        If (e.Control IsNot Nothing AndAlso e.Control.GetType().ToString() = "System.Windows.Forms.DataGridViewTextBoxEditingControl") Then
             Dim tb As TextBox = CType(e.Control, TextBox)
             AddHandler tb.KeyDown, AddressOf TextBox_Down1
         End If

@@ -91,6 +91,8 @@ Public Class DeviceTests
         Dim grid As DataGridView = Main.dataUsrMfrReadWrite
         For row As Integer = 1 To 4
             grid.Item(2, row).Value = "A1 B2 C3h"
+            grid.CurrentCell = grid.Item(3, row)
+            grid.EndEdit()
             grid.Item(3, row).Value = transfers(row - 1)
         Next
         Click(Main.cmdApply)
