@@ -433,6 +433,8 @@ Public Class PMBusDebug
     Private Sub dataReadWrite_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dataReadWrite.EditingControlShowing
 
         Dim tb As TextBox = CType(e.Control, TextBox)
+        ' The grid may hand the same text box for every edit, so the handler is attached once.
+        RemoveHandler tb.KeyDown, AddressOf TextBox_Down
         AddHandler tb.KeyDown, AddressOf TextBox_Down
     End Sub
 
@@ -779,6 +781,7 @@ Public Class PMBusDebug
         ' control at all, so only the text box gets the handler.
         If (e.Control IsNot Nothing AndAlso e.Control.GetType().ToString() = "System.Windows.Forms.DataGridViewTextBoxEditingControl") Then
             Dim tb As TextBox = CType(e.Control, TextBox)
+            RemoveHandler tb.KeyDown, AddressOf TextBox_Down1
             AddHandler tb.KeyDown, AddressOf TextBox_Down1
         End If
     End Sub
