@@ -13,6 +13,8 @@ Public Class PMBusDebug
 
 
     Private Sub mnuNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNew.Click
+        ' An edit closed without Configure leaves the flag set; cleared so the new file is asked for.
+        GlobalValue.Editconfiguration = False
         frmPMBusConfig.Show()
     End Sub
 

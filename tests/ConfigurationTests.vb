@@ -15,6 +15,9 @@ Public Class ConfigurationTests
 
     <Fact>
     Public Sub NewConfigurationSavesTheLayoutAndLoadsIt()
+        ' An edit left with Escape must not turn the new configuration into an edit of that file.
+        Answer(Sub() Main.EditConfigurationToolStripMenuItem.PerformClick(), Config(94, "PAGE"))
+        Raise(ConfigForm, "OnKeyDown", New KeyEventArgs(Keys.Escape))
         Main.mnuNew.PerformClick()
         Dim form As frmPMBusConfig = ConfigForm
         form.txtpowersupplyname.Text = "PSU1"
@@ -23,10 +26,10 @@ Public Class ConfigurationTests
         form.chkpmbusCommand.SetItemChecked(form.chkpmbusCommand.Items.IndexOf("VOUT_COMMAND"), True)
         form.chkpmbusCommand.SetItemChecked(form.chkpmbusCommand.Items.IndexOf("MFR_SPECIFIC_00"), True)
 
-        Dim messages = Answer(Sub() form.cmdConfig.PerformClick(), IO.Path.Combine(Folder, "psu"))
+        Dim messages = Answer(Sub() form.cmdConfig.PerformClick(), IO.Path.Combine(Folder, "new"))
 
         Assert.Equal({"New configuration file created"}, messages)
-        Assert.Equal({"PSU1", "90", "2", "VOUT_COMMAND", "MFR_SPECIFIC_00"}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "psu.config")))
+        Assert.Equal({"PSU1", "90", "2", "VOUT_COMMAND", "MFR_SPECIFIC_00"}, IO.File.ReadAllLines(IO.Path.Combine(Folder, "new.config")))
         Assert.Equal({"PSU1", "90", "2"}, {Main.lblPowerSupplyName.Text, Main.lblPMBusAddress.Text, Main.lblNoofoutput.Text})
         Assert.True(form.IsDisposed)
     End Sub
