@@ -566,8 +566,9 @@ Public Class PMBusDebug
 
     ''' <summary>
     ''' Sends every checked row that has a value. Standard commands go with the Addressrw transfer,
-    ''' and user/MFR commands with the transfer chosen in column 4. A failed write puts "Error" in
-    ''' that row, and the other rows are still sent. PEC, write protect and control are written last.
+    ''' and user/MFR commands with the transfer chosen in column 4; rows with none are skipped. A
+    ''' failed write puts "Error" in that row, and the other rows are still sent. PEC, write protect
+    ''' and control are written last.
     ''' </summary>
     Private Sub cmdApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApply.Click
         Try
@@ -622,7 +623,7 @@ Public Class PMBusDebug
             If dataUsrMfrReadWrite.Rows.Count > 0 Then
                 For iRcount As Integer = 1 To dataUsrMfrReadWrite.Rows.Count - 1 Step 1
 
-                    If (dataUsrMfrReadWrite.Item(0, iRcount).Value = True And dataUsrMfrReadWrite.Item(2, iRcount).Value <> "") Then
+                    If (dataUsrMfrReadWrite.Item(0, iRcount).Value = True And dataUsrMfrReadWrite.Item(2, iRcount).Value <> "" And dataUsrMfrReadWrite.Item(4, iRcount).Value <> "") Then
 
                         If (dataUsrMfrReadWrite.Item(4, iRcount).Value = "Sendbyte") Then
                             strWriteData = PMBus.PMBus.WriteTrans.Sendbyte

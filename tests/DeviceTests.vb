@@ -76,12 +76,15 @@ Public Class DeviceTests
 
     <Fact>
     Public Sub MfrSpecificWordIsWrittenAndReadBack()
-        Load(24, "MFR_SPECIFIC_05")
+        Load(24, "MFR_SPECIFIC_05", "MFR_SPECIFIC_06")
         Assert.Empty(Type(Main.dataUsrMfrReadWrite, 1, "1234"))
+        ' A row with no write transfer chosen is not written.
+        Main.dataUsrMfrReadWrite.Item(2, 2).Value = "56 78h"
+        Main.dataUsrMfrReadWrite.Item(4, 2).Value = ""
         Click(Main.cmdApply)
         ClearValues()
         Click(Main.cmdReadData)
-        Assert.Equal("12 34h", Main.dataUsrMfrReadWrite.Item(2, 1).Value)
+        Assert.Equal({"12 34h", "Error"}, Column(Main.dataUsrMfrReadWrite, 2).Skip(1))
     End Sub
 
     <Fact>
