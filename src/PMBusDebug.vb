@@ -294,7 +294,6 @@ Public Class PMBusDebug
         Dim strPMCommand As PMBus.PMBus.Command
         Dim strpmbusrdata As Byte() = {1}
         Dim ICommand As Integer
-        Dim i As Integer
         Dim strReturnval As Status
         Dim strCommand As String() = {"", "", ""}
         Dim strdataPMBus As String
@@ -341,11 +340,8 @@ Public Class PMBusDebug
         Dim pmadd As Byte
         Dim pmbusUMcmd As Byte
         Dim pmbusMfrdata As Byte
-        Dim data As Byte
         Dim word1 As Byte
         Dim word2 As Byte
-        Dim i As Integer
-        Dim ICommand As Integer
         Dim barrypCall As Integer
         Dim buflenpCall As Integer
         Dim pmalert As PMBus.PMBus = New PMBus.PMBus
@@ -441,7 +437,6 @@ Public Class PMBusDebug
     End Sub
 
     Private Sub TextBox_Down(ByVal sender As Object, ByVal E As KeyEventArgs)
-        Dim textbox As TextBox = DirectCast(sender, TextBox)
         GlobalValue.boolValueChange = True
     End Sub
 
@@ -453,14 +448,12 @@ Public Class PMBusDebug
     ''' cmdApply_Click.
     ''' </summary>
     Private Function writePMBusData(ByVal strCommand As String, ByVal strdata As String, ByVal i As Integer, ByRef strReturndata As String) As Status
-        Dim cmd As Byte
         Dim intTmp As Long
         Dim charArr() As Char
         Dim strword As PMBus.PMBus.CommandStruct
         Dim cmdPM As PMBus.PMBus.Command = Nothing
         Dim strpmbusrdata() As Byte
         Dim count As Integer
-        Dim strReturnval As Status = Nothing
         strword = Nothing
         GlobalValue.PMBusdata = New PMBus.PMBus
         strReturndata = ""
@@ -579,10 +572,8 @@ Public Class PMBusDebug
             Dim separator As Char() = {" "}
             Dim subStrs As String()
             Dim strpmbusrdata() As Byte
-            Dim counter As Integer
             Dim start As Integer
             Dim strReturnval As Status
-            Dim strIndex As Integer
             Dim strWriteData As PMBus.PMBus.WriteTrans
 
             GlobalValue.PMBusdata = New PMBus.PMBus
@@ -666,12 +657,10 @@ Public Class PMBusDebug
     ''' transfer name chosen in column 4. Blockwrite values have no length limit here.
     ''' </summary>
     Private Function writePMBusUsrMFRData(ByVal strCommand As String, ByVal strdata As String, ByVal strWriteData As String, ByRef strReturndata As String) As Status
-        Dim cmd As Byte
         Dim intTmp As Long
         Dim charArr() As Char
         Dim pmbusrdata() As Byte
         Dim count As Integer
-        Dim strReturnval As Status = Nothing
 
         strReturndata = ""
 
@@ -790,7 +779,6 @@ Public Class PMBusDebug
     End Sub
 
     Private Sub TextBox_Down1(ByVal sender As Object, ByVal E As KeyEventArgs)
-        Dim textbox As TextBox = DirectCast(sender, TextBox)
         GlobalValue.boolUsrMFRValueChange = True
     End Sub
 
