@@ -358,16 +358,16 @@ Public Class PMBusDebug
                 strusercommand = Trim(CStr(dataUsrMfrReadWrite.Item(1, ichk).Value.ToString()))
                 If strusercommand.StartsWith("MFR_SPECIFIC_") Then
                     ' The last two characters of the name are read as a decimal number and added
-                    ' to the command base: 208 (D0h) for MFR_SPECIFIC_, 176 (B0h) for USER_DATA_.
+                    ' to the code of MFR_SPECIFIC_00 (D0h) or USER_DATA_00 (B0h).
                     ' For example, MFR_SPECIFIC_05 gives 213 (D5h). The sum must fit in a Byte.
                     ' This runs for every row, checked or not, so a name that does not end in two
                     ' decimal digits raises to cmdReadData_Click's Catch even when its row is
                     ' unchecked.
                     pmbusUMcmd = CByte(strusercommand.Substring(strusercommand.Length - 2, 2))
-                    pmbusUMcmd = pmbusUMcmd + 208
+                    pmbusUMcmd = pmbusUMcmd + PMBus.PMBus.Command.mfr_specific_00
                 ElseIf strusercommand.StartsWith("USER_DATA_") Then
                     pmbusUMcmd = CByte(strusercommand.Substring(strusercommand.Length - 2, 2))
-                    pmbusUMcmd = pmbusUMcmd + 176
+                    pmbusUMcmd = pmbusUMcmd + PMBus.PMBus.Command.user_data_00
                 End If
 
                 If (dataUsrMfrReadWrite.Item(0, ichk).Value = True And dataUsrMfrReadWrite.Item(3, ichk).Value <> "") Then
