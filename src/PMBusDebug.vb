@@ -254,17 +254,13 @@ Public Class PMBusDebug
                 Dim iRcount As Integer
 
                 GlobalValue.strCommand = New ArrayList
-                Dim strArrCommand(2) As String
 
 
                 For iRcount = 1 To dataReadWrite.Rows.Count - 1 Step 1
                     If (dataReadWrite.Item(0, iRcount).Value = True) Then
                         ' The row index is stored as text next to the name, so readPMBusData can
                         ' put each result back in its own row.
-                        Dim str() As String = {iRcount.ToString, dataReadWrite.Item(1, iRcount).Value}
-                        strArrCommand = str
-                        GlobalValue.strCommand.Add(strArrCommand)
-                        strArrCommand = Nothing
+                        GlobalValue.strCommand.Add(New String() {iRcount.ToString, dataReadWrite.Item(1, iRcount).Value})
                     End If
 
                 Next
@@ -355,7 +351,7 @@ Public Class PMBusDebug
 
         If dataUsrMfrReadWrite.Rows.Count > 1 Then
             For ichk As Integer = 1 To dataUsrMfrReadWrite.Rows.Count - 1 Step 1
-                strusercommand = Trim(CStr(dataUsrMfrReadWrite.Item(1, ichk).Value.ToString()))
+                strusercommand = Trim(dataUsrMfrReadWrite.Item(1, ichk).Value.ToString())
                 If strusercommand.StartsWith("MFR_SPECIFIC_") Then
                     ' The last two characters of the name are read as a decimal number and added
                     ' to the code of MFR_SPECIFIC_00 (D0h) or USER_DATA_00 (B0h).
@@ -526,9 +522,7 @@ Public Class PMBusDebug
     ''' </summary>
     Private Sub dataReadWrite_CellEndEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dataReadWrite.CellEndEdit
         Dim strReturnval As Status
-        Dim returnData As String
-
-        returnData = "ab"
+        Dim returnData As String = ""
 
         ' Nothing compares equal to "" in VB, so a blank or never-set value is ignored.
         If (dataReadWrite.Item(2, e.RowIndex).Value = "") Then
@@ -734,9 +728,7 @@ Public Class PMBusDebug
     Private Sub dataUsrMfrReadWrite_CellEndEdit(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dataUsrMfrReadWrite.CellEndEdit
 
         Dim strReturnval As Status
-        Dim returnvalData As String
-
-        returnvalData = "ab"
+        Dim returnvalData As String = ""
 
         If (dataUsrMfrReadWrite.Item(2, e.RowIndex).Value = "") Then
             Exit Sub

@@ -27,7 +27,7 @@ Public Class frmPMBusConfig
                     ' ticked command in list order, including "SELECT ALL" when ticked and any
                     ' trailing spaces in the item text.
                     Using mreader As IO.StreamWriter = IO.File.CreateText(filename)
-                        mreader.WriteLine(txtpowersupplyname.Text.ToString)
+                        mreader.WriteLine(txtpowersupplyname.Text)
                         mreader.WriteLine(numPMbusAddress.Value)
                         mreader.WriteLine(numNumofOutput.Value)
                         For i = 0 To chkpmbusCommand.CheckedItems.Count - 1
@@ -47,7 +47,7 @@ Public Class frmPMBusConfig
 
                     ' CreateText empties the open file first, so the whole layout is rewritten,
                     ' not appended.
-                    mreader.WriteLine(txtpowersupplyname.Text.ToString)
+                    mreader.WriteLine(txtpowersupplyname.Text)
                     mreader.WriteLine(numPMbusAddress.Value)
                     mreader.WriteLine(numNumofOutput.Value)
 
