@@ -340,7 +340,7 @@ Public Class PMBusDebug
         Dim word2 As Byte
         Dim barrypCall As Integer
         Dim buflenpCall As Integer
-        Dim pmalert As PMBus.PMBus = New PMBus.PMBus
+        Dim device As PMBus.PMBus = New PMBus.PMBus
         Dim strPMBdata() As Byte = {0}
         Dim strreturnval As USB_Adapter_Driver.USB_Adapter.Status
         Dim strusercommand As String
@@ -368,14 +368,14 @@ Public Class PMBusDebug
 
                 If (dataUsrMfrReadWrite.Item(0, ichk).Value = True And dataUsrMfrReadWrite.Item(3, ichk).Value <> "") Then
                     If (dataUsrMfrReadWrite.Item(3, ichk).Value = "Readbyte") Then
-                        strreturnval = pmalert.readByte(pmadd, pmbusUMcmd, pmbusMfrdata)
+                        strreturnval = device.readByte(pmadd, pmbusUMcmd, pmbusMfrdata)
                         If strreturnval = USB_Adapter_Driver.USB_Adapter.Status.Success Then
                             dataUsrMfrReadWrite.Item(2, ichk).Value = Hex(pmbusMfrdata) & "h"
                         Else
                             dataUsrMfrReadWrite.Item(2, ichk).Value = "Error"
                         End If
                     ElseIf (dataUsrMfrReadWrite.Item(3, ichk).Value = "Readword") Then
-                        strreturnval = pmalert.readWord(pmadd, pmbusUMcmd, word1, word2)
+                        strreturnval = device.readWord(pmadd, pmbusUMcmd, word1, word2)
                         If strreturnval = USB_Adapter_Driver.USB_Adapter.Status.Success Then
                             ' The bytes are shown in the order readWord returns them.
                             dataUsrMfrReadWrite.Item(2, ichk).Value = Hex(word1) & " " & Hex(word2) & "h"
@@ -385,7 +385,7 @@ Public Class PMBusDebug
 
                     ElseIf (dataUsrMfrReadWrite.Item(3, ichk).Value = "Blockread") Then
                         ' buflenpCall gives how many bytes of abCall are shown.
-                        strreturnval = pmalert.readBlock(pmadd, pmbusUMcmd, buflenpCall, abCall, False)
+                        strreturnval = device.readBlock(pmadd, pmbusUMcmd, buflenpCall, abCall, False)
                         If strreturnval = USB_Adapter_Driver.USB_Adapter.Status.Success Then
                             For iPMBusValue As Integer = 0 To buflenpCall - 1
                                 If iPMBusValue = 0 Then
@@ -399,7 +399,7 @@ Public Class PMBusDebug
                             dataUsrMfrReadWrite.Item(2, ichk).Value = "Error"
                         End If
                     ElseIf (dataUsrMfrReadWrite.Item(3, ichk).Value = "Blockreadblockwriteprocesscall") Then
-                        strreturnval = pmalert.blockWriteBlockReadProcessCall(pmadd, pmbusUMcmd, barrypCall, strPMBdata, buflenpCall, abCall)
+                        strreturnval = device.blockWriteBlockReadProcessCall(pmadd, pmbusUMcmd, barrypCall, strPMBdata, buflenpCall, abCall)
                         If strreturnval = USB_Adapter_Driver.USB_Adapter.Status.Success Then
                             For iPMBusValue As Integer = 0 To buflenpCall - 1
                                 If iPMBusValue = 0 Then
@@ -416,7 +416,7 @@ Public Class PMBusDebug
                 End If
             Next
         End If
-        pmalert = Nothing
+        device = Nothing
     End Sub
 
     ''' <summary>
@@ -778,32 +778,32 @@ Public Class PMBusDebug
     ''' Refreshes PEC, write protect, the alert line and the control check boxes from the device.
     ''' </summary>
     Private Sub ReadOtherdata()
-        Dim pmalert As PMBus.PMBus = New PMBus.PMBus
+        Dim device As PMBus.PMBus = New PMBus.PMBus
         Dim strcontroldata As Byte
         Dim strsetcontrol As String
-        Dim strHex As USB_Adapter_Driver.USB_Adapter.LogicLevel
+        Dim level As USB_Adapter_Driver.USB_Adapter.LogicLevel
         Dim charArr() As Char
         Dim boolcontrol As Boolean
         Dim i As Integer
 
         Try
-            chkPECEnabled.Checked = pmalert.pecEnabled()
-            If pmalert.getWriteProtect(strHex) = USB_Adapter_Driver.USB_Adapter.Status.Success Then
-                If strHex = USB_Adapter_Driver.USB_Adapter.LogicLevel.High Then
-                    chkWriteProtect.Checked = strHex
-                ElseIf strHex = USB_Adapter_Driver.USB_Adapter.LogicLevel.Low Then
-                    chkWriteProtect.Checked = strHex
+            chkPECEnabled.Checked = device.pecEnabled()
+            If device.getWriteProtect(level) = USB_Adapter_Driver.USB_Adapter.Status.Success Then
+                If level = USB_Adapter_Driver.USB_Adapter.LogicLevel.High Then
+                    chkWriteProtect.Checked = level
+                ElseIf level = USB_Adapter_Driver.USB_Adapter.LogicLevel.Low Then
+                    chkWriteProtect.Checked = level
                 End If
             Else
                 chkWriteProtect.Text = "Write protect - Failed"
                 chkWriteProtect.BackColor = Color.Violet
             End If
 
-            If pmalert.getAlertLogicLevel(strHex) Then
-                If strHex = USB_Adapter_Driver.USB_Adapter.LogicLevel.High Then
+            If device.getAlertLogicLevel(level) Then
+                If level = USB_Adapter_Driver.USB_Adapter.LogicLevel.High Then
                     lblAlert.Text = "High"
                     lblAlert.BackColor = Color.Red
-                ElseIf strHex = USB_Adapter_Driver.USB_Adapter.LogicLevel.Low Then
+                ElseIf level = USB_Adapter_Driver.USB_Adapter.LogicLevel.Low Then
                     lblAlert.Text = "Low"
                     lblAlert.BackColor = Color.Blue
                 End If
@@ -840,7 +840,7 @@ Public Class PMBusDebug
                 strsetcontrol = strsetcontrol & "0"
             End If
 
-            boolcontrol = pmalert.getControl(Convert.ToInt16(strsetcontrol, 2), strcontroldata)
+            boolcontrol = device.getControl(Convert.ToInt16(strsetcontrol, 2), strcontroldata)
 
 
             If boolcontrol Then
@@ -911,7 +911,7 @@ Public Class PMBusDebug
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-        pmalert = Nothing
+        device = Nothing
     End Sub
 
     ''' <summary>
@@ -919,19 +919,19 @@ Public Class PMBusDebug
     ''' </summary>
     Private Sub WriteOtherdata()
 
-        Dim pmalert As PMBus.PMBus = New PMBus.PMBus
+        Dim device As PMBus.PMBus = New PMBus.PMBus
         Dim strPMPecEnable As Boolean
         Dim strPMWriteProtect As USB_Adapter_Driver.USB_Adapter.LogicLevel
         Dim strPMControl As String
 
         Try
-            strPMPecEnable = pmalert.setPecEnabled(chkPECEnabled.Checked)
+            strPMPecEnable = device.setPecEnabled(chkPECEnabled.Checked)
             If Not strPMPecEnable Then
                 MsgBox("Error on set PECEnabled", MsgBoxStyle.Critical)
             End If
 
             strPMWriteProtect = chkWriteProtect.Checked
-            If pmalert.setWriteProtect(strPMWriteProtect) Then
+            If device.setWriteProtect(strPMWriteProtect) Then
                 MsgBox("Error on set Writeprotect", MsgBoxStyle.Critical)
             End If
 
@@ -962,10 +962,10 @@ Public Class PMBusDebug
             End If
 
             ' 31 is 11111 in binary, the same five bit positions the check boxes fill.
-            If pmalert.setControl(31, Convert.ToInt16(strPMControl, 2)) Then
+            If device.setControl(31, Convert.ToInt16(strPMControl, 2)) Then
                 MsgBox("Error on set PMBus Control", MsgBoxStyle.Critical)
             End If
-            pmalert = Nothing
+            device = Nothing
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -26,15 +26,15 @@ Public Class frmPMBusConfig
                     ' The layout is one value per line: name, address, output count, then each
                     ' ticked command in list order, including "SELECT ALL" when ticked and any
                     ' trailing spaces in the item text.
-                    Using mreader As IO.StreamWriter = IO.File.CreateText(filename)
-                        mreader.WriteLine(txtpowersupplyname.Text)
-                        mreader.WriteLine(numPMbusAddress.Value)
-                        mreader.WriteLine(numNumofOutput.Value)
+                    Using writer As IO.StreamWriter = IO.File.CreateText(filename)
+                        writer.WriteLine(txtpowersupplyname.Text)
+                        writer.WriteLine(numPMbusAddress.Value)
+                        writer.WriteLine(numNumofOutput.Value)
                         For i = 0 To chkpmbusCommand.CheckedItems.Count - 1
-                            mreader.WriteLine(chkpmbusCommand.CheckedItems(i).ToString)
+                            writer.WriteLine(chkpmbusCommand.CheckedItems(i).ToString)
 
                         Next
-                        mreader.Close()
+                        writer.Close()
                         MsgBox("New configuration file created", MsgBoxStyle.Information)
                         PMBusDebug.openConfiguration(filename)
                         Me.Close()
@@ -43,19 +43,19 @@ Public Class frmPMBusConfig
                 End If
             Else
                 'modify existing file
-                Using mreader As IO.StreamWriter = IO.File.CreateText(GlobalValue.strFileName)
+                Using writer As IO.StreamWriter = IO.File.CreateText(GlobalValue.strFileName)
 
                     ' CreateText empties the open file first, so the whole layout is rewritten,
                     ' not appended.
-                    mreader.WriteLine(txtpowersupplyname.Text)
-                    mreader.WriteLine(numPMbusAddress.Value)
-                    mreader.WriteLine(numNumofOutput.Value)
+                    writer.WriteLine(txtpowersupplyname.Text)
+                    writer.WriteLine(numPMbusAddress.Value)
+                    writer.WriteLine(numNumofOutput.Value)
 
                     For i = 0 To chkpmbusCommand.CheckedItems.Count - 1
-                        mreader.WriteLine(chkpmbusCommand.CheckedItems(i).ToString)
+                        writer.WriteLine(chkpmbusCommand.CheckedItems(i).ToString)
 
                     Next
-                    mreader.Close()
+                    writer.Close()
                     MsgBox("Configuration file modified", MsgBoxStyle.Information)
                     PMBusDebug.openConfiguration(GlobalValue.strFileName)
                     ' Clearing these sends the next save through the new-file branch.
